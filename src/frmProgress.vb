@@ -1,0 +1,15 @@
+Public Class frmProgress
+
+#Region "Variable Declarations"
+#End Region
+
+
+    Public Sub New()
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+
+    End Sub
+End Class
